@@ -465,6 +465,7 @@ Public Module General
     Public Enum MsgType
         mtError
         mtConfirm
+        mtWarning
     End Enum
 
     ''' <summary>
@@ -502,7 +503,7 @@ Public Module General
                 Dim key As String
                 Dim Foundsetup As Boolean
                 Dim iStream As StreamReader
-                iStream = New StreamReader(appdir & "\pds.ini", True)
+                iStream = New StreamReader(appdir & "\PDS.INI", True)
                 '//read in setup variables
                 Foundsetup = False
                 While Not Foundsetup
