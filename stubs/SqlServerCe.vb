@@ -15,7 +15,7 @@ Namespace System.Data.SqlServerCe
 
     Friend Module SqlCeFile
         ''' <summary>"Data Source = \x\y.sdf" becomes the SQLite file's own connection string.</summary>
-        Public Function ConnectionString(ByVal ce As String) As String
+        Public Function SqliteSource(ByVal ce As String) As String
             Dim path As String = ce.Substring(ce.IndexOf("="c) + 1).Trim()
             If System.IO.Path.DirectorySeparatorChar = "/"c Then path = path.Replace("\"c, "/"c)
             Return "Data Source=" & path & ";Version=3"
@@ -33,7 +33,7 @@ Namespace System.Data.SqlServerCe
             source = connectionString
         End Sub
         Public Sub CreateDatabase()
-            Dim c As New SqliteConnection(ConnectionString(source))
+            Dim c As New SqliteConnection(SqliteSource(source))
             c.Open()
             c.Close()
         End Sub
@@ -43,7 +43,7 @@ Namespace System.Data.SqlServerCe
         Implements System.IDisposable
         Friend ReadOnly Inner As SqliteConnection
         Public Sub New(ByVal connectionString As String)
-            Inner = New SqliteConnection(ConnectionString(connectionString))
+            Inner = New SqliteConnection(SqliteSource(connectionString))
         End Sub
         Public Sub Open()
             Inner.Open()

@@ -14,7 +14,6 @@ Public MustInherit Class DeviceTest
     ''' <summary>The text of every message box and message screen shown, in order.</summary>
     Protected ReadOnly Messages As New List(Of String)
     Private steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
-    Private ReadOnly errors As New List(Of String)
     Private lastForm As Form
     Private waited As Integer
 
@@ -76,8 +75,7 @@ Public MustInherit Class DeviceTest
         Finally
             t.Stop()
         End Try
-        If steps.Count > 0 Then errors.Add("never shown: " & steps.Peek().Key)
-        Assert.True(errors.Count = 0, String.Join(vbLf, errors) & vbLf & "messages: " & String.Join(" | ", Messages))
+        Assert.True(steps.Count = 0, "never shown: " & If(steps.Count > 0, steps.Peek().Key, "") & vbLf & "messages: " & String.Join(" | ", Messages))
     End Sub
 
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
@@ -93,10 +91,9 @@ Public MustInherit Class DeviceTest
         Else
             waited += 1
             If waited < 100 Then Return
-            waited = 0
-            errors.Add("not expected: " & name & " " & TextOf(top))
-            lastForm = top
-            top.BeginInvoke(Sub() top.DialogResult = DialogResult.Cancel)
+            ' A workflow can loop until its dialog says OK: the test ends here.
+            Console.WriteLine("not expected: " & name & " " & TextOf(top) & vbLf & "messages: " & String.Join(" | ", Messages))
+            Environment.Exit(2)
         End If
     End Sub
 
@@ -150,8 +147,11 @@ Public MustInherit Class DeviceTest
         Return New KeyValuePair(Of String, Action(Of Form))(form, action)
     End Function
 
-    Protected Function Scanned() As String()
+    ''' <summary>The lines of scanned.dat, each as its fields with the padding trimmed.</summary>
+    Protected Function Scanned() As Dictionary(Of String, String)()
         If Not File.Exists(DataDir & "scanned.dat") Then Return {}
-        Return File.ReadAllLines(DataDir & "scanned.dat").Where(Function(l) l <> "").ToArray()
+        Return File.ReadAllLines(DataDir & "scanned.dat").Where(Function(l) l <> "").Select(
+            Function(l) l.Split({"||"}, StringSplitOptions.RemoveEmptyEntries).ToDictionary(
+                Function(f) f.Substring(0, f.IndexOf("="c)), Function(f) f.Substring(f.IndexOf("="c) + 1).Trim())).ToArray()
     End Function
 End Class
