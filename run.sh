@@ -29,7 +29,7 @@ fi
 # The FTP server, holding the back office's lookup files, with PDS.INI's user and password.
 export FTP_ROOT=${FTP_ROOT:-/tmp/maqs-ftp}
 mkdir -p $FTP_ROOT && cp stubs/data/* $FTP_ROOT/
-python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u maqs -P maqs -d $FTP_ROOT -w >/tmp/maqs-ftp.log 2>&1 & pids="$pids $!"
+/usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u maqs -P maqs -d $FTP_ROOT -w >/tmp/maqs-ftp.log 2>&1 & pids="$pids $!"
 sleep 1
 cd bin
 if [ "$1" = test ]; then

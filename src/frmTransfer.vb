@@ -15,8 +15,8 @@ Public Class frmTransfer
     ''' <summary>
     ''' DownloadData picks one entry by index, so valid values for pWhichFile are 0 to 7.
     ''' </summary>
-    Public Shared downloadFiles As String() = New String() {"stores.txt", "stercomb.txt", "Eqptask.txt", _
-                                                            "Operator.txt", "Product.txt", "sites.txt", "discreason.txt", "stockid.txt"}
+    Public Shared downloadFiles As String() = New String() {"stores.txt", "stercomb.txt", "EqpTask.txt", _
+                                                            "operator.txt", "product.txt", "sites.txt", "discreason.txt", "stockid.txt"}
 
     Private mode As TransferMode
     Private iWhichFile As Integer
@@ -197,7 +197,7 @@ Public Class frmTransfer
             Me.pbProgress.Value = 0
             Me.totalBytesTransferred = 0
 
-            ' For example, index 2 shows "Eqptask.txt, 3 of 8 files".
+            ' For example, index 2 shows "EqpTask.txt, 3 of 8 files".
             lblStatus.Text = String.Format("Downloading: {0}, {1} of {2} files ...", oneFile, iWhichFile + 1, _
                 downloadFiles.Length)
             Me.Update()

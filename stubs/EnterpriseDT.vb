@@ -1,7 +1,8 @@
 ' Stand-in for the EnterpriseDT FTP client (edtFTPnet): only the members the program calls,
-' doing real FTP through the framework's FtpWebRequest.
+' doing real FTP through FluentFTP.
 Imports System.IO
 Imports System.Net
+Imports FluentFTP
 
 Namespace EnterpriseDT.Net.Ftp
 
@@ -18,8 +19,7 @@ Namespace EnterpriseDT.Net.Ftp
     Public Class FTPClient
         Private ReadOnly host As String
         Private ReadOnly port As Integer
-        Private credentials As NetworkCredential
-        Private dir As String = "/"
+        Private client As FluentFTP.FtpClient
 
         Public Property TransferNotifyInterval() As Integer = 4096
         Public Event BytesTransferred As BytesTransferredHandler
@@ -35,75 +35,52 @@ Namespace EnterpriseDT.Net.Ftp
             Me.port = port
         End Sub
 
-        Private Function Request(ByVal remote As String, ByVal method As String) As FtpWebRequest
-            If Not remote.StartsWith("/") Then remote = dir.TrimEnd("/"c) & "/" & remote
-            Dim r As FtpWebRequest = CType(WebRequest.Create("ftp://" & host & ":" & port & remote), FtpWebRequest)
-            r.Method = method
-            r.Credentials = credentials
-            r.UsePassive = True
-            r.UseBinary = True
-            r.KeepAlive = False
-            r.Timeout = 30000
-            Return r
-        End Function
-
-        ''' <summary>Logs in to check the user and password: an error is raised as the server gives it.</summary>
         Public Sub Login(ByVal user As String, ByVal password As String)
-            credentials = New NetworkCredential(user, password)
-            Request("/", WebRequestMethods.Ftp.PrintWorkingDirectory).GetResponse().Close()
+            client = New FluentFTP.FtpClient(host, user, password, port)
+            client.Connect()
         End Sub
 
         Public Sub ChDir(ByVal remoteDir As String)
-            dir = remoteDir
+            client.SetWorkingDirectory(remoteDir)
         End Sub
 
-        Private Sub Copy(ByVal source As Stream, ByVal target As Stream)
-            RaiseEvent TransferStarted(Me, System.EventArgs.Empty)
-            Dim buffer(Math.Max(TransferNotifyInterval, 1) - 1) As Byte
-            Dim total As Long = 0
-            Dim n As Integer = source.Read(buffer, 0, buffer.Length)
-            While n > 0
-                target.Write(buffer, 0, n)
-                total += n
-                RaiseEvent BytesTransferred(Me, New BytesTransferredEventArgs(total))
-                n = source.Read(buffer, 0, buffer.Length)
-            End While
-            RaiseEvent TransferComplete(Me, System.EventArgs.Empty)
+        Private Sub Progress(ByVal p As FtpProgress)
+            RaiseEvent BytesTransferred(Me, New BytesTransferredEventArgs(p.TransferredBytes))
         End Sub
 
         Public Sub Put(ByVal localPath As String, ByVal remoteFile As String)
-            Dim r As FtpWebRequest = Request(remoteFile, WebRequestMethods.Ftp.UploadFile)
-            Using source As Stream = File.OpenRead(localPath), target As Stream = r.GetRequestStream()
-                Copy(source, target)
-            End Using
-            r.GetResponse().Close()
+            RaiseEvent TransferStarted(Me, System.EventArgs.Empty)
+            If client.UploadFile(localPath, remoteFile, FtpRemoteExists.Overwrite, False, FtpVerify.None, AddressOf Progress) <> FtpStatus.Success Then
+                Throw New IOException("STOR " & remoteFile & " failed")
+            End If
+            RaiseEvent TransferComplete(Me, System.EventArgs.Empty)
         End Sub
 
         Public Sub Rename(ByVal fromName As String, ByVal toName As String)
-            Dim r As FtpWebRequest = Request(fromName, WebRequestMethods.Ftp.Rename)
-            r.RenameTo = toName
-            r.GetResponse().Close()
+            client.Rename(fromName, toName)
         End Sub
 
         Public Function Size(ByVal remoteFile As String) As Long
-            Using response As FtpWebResponse = CType(Request(remoteFile, WebRequestMethods.Ftp.GetFileSize).GetResponse(), FtpWebResponse)
-                Return response.ContentLength
-            End Using
+            Dim n As Long = client.GetFileSize(remoteFile)
+            If n < 0 Then Throw New IOException("550 SIZE " & remoteFile & ": no such file")
+            Return n
         End Function
 
         ''' <summary>A failed download is raised with the RETR command named in its message.</summary>
         Public Sub [Get](ByVal localPath As String, ByVal remoteFile As String)
+            RaiseEvent TransferStarted(Me, System.EventArgs.Empty)
+            Dim result As FtpStatus
             Try
-                Using response As WebResponse = Request(remoteFile, WebRequestMethods.Ftp.DownloadFile).GetResponse(), _
-                      source As Stream = response.GetResponseStream(), target As Stream = File.Create(localPath)
-                    Copy(source, target)
-                End Using
-            Catch ex As WebException
-                Throw New IOException(ex.Message & " (RETR " & remoteFile & ")", ex)
+                result = client.DownloadFile(localPath, remoteFile, FtpLocalExists.Overwrite, FtpVerify.None, AddressOf Progress)
+            Catch ex As System.Exception
+                Throw New IOException("550 RETR " & remoteFile & ": " & ex.Message, ex)
             End Try
+            If result <> FtpStatus.Success Then Throw New IOException("550 RETR " & remoteFile & " failed")
+            RaiseEvent TransferComplete(Me, System.EventArgs.Empty)
         End Sub
 
         Public Sub Quit()
+            If client IsNot Nothing Then client.Disconnect()
         End Sub
     End Class
 

@@ -14,7 +14,7 @@ Public MustInherit Class DeviceTest
     ''' <summary>The text of every message box and message screen shown, in order.</summary>
     Protected ReadOnly Messages As New List(Of String)
     Private steps As New Queue(Of KeyValuePair(Of String, Action(Of Form)))
-    Private lastForm As Form
+    Private lastForm, seenForm As Form
     Private waited As Integer
 
     Public Sub New()
@@ -81,6 +81,8 @@ Public MustInherit Class DeviceTest
     Private Sub Tick(ByVal sender As Object, ByVal e As EventArgs)
         Dim top = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f IsNot Main)
         If top Is Nothing OrElse Not top.IsHandleCreated Then Return
+        If top IsNot seenForm Then waited = 0
+        seenForm = top
         Dim name = top.GetType().Name
         If top IsNot lastForm AndAlso steps.Count > 0 AndAlso steps.Peek().Key = name Then
             lastForm = top
