@@ -6,7 +6,7 @@ set -e
 cd "$(dirname "$0")"
 ROOT=$PWD
 need=""
-for p in mono-complete xvfb python3-pyftpdlib fonts-liberation locales; do
+for p in mono-complete xvfb python3-pyftpdlib fonts-liberation locales postgresql; do
   dpkg -s $p >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then
@@ -30,11 +30,22 @@ fi
 export FTP_ROOT=${FTP_ROOT:-/tmp/maqs-ftp}
 mkdir -p $FTP_ROOT && cp stubs/data/* $FTP_ROOT/
 /usr/bin/python3 -m pyftpdlib -i 127.0.0.1 -p 2121 -u maqs -P maqs -d $FTP_ROOT -w >/tmp/maqs-ftp.log 2>&1 & pids="$pids $!"
+# The back office's SQL Server: PostgreSQL in a folder of its own, behind the TDS listener.
+PG=/tmp/maqs-pg; PGBIN=$(ls -d /usr/lib/postgresql/*/bin | tail -1)
+pkill -f "postgres -D $PG/data" && sleep 1; rm -rf $PG && mkdir -p $PG && chown postgres $PG
+su postgres -c "$PGBIN/initdb -D $PG/data -A trust -U postgres" >/dev/null
+su postgres -c "$PGBIN/pg_ctl -D $PG/data -o '-h 127.0.0.1 -p 5544 -k $PG' -l $PG/log -w start" >/dev/null
+trap 'kill $pids 2>/dev/null; su postgres -c "$PGBIN/pg_ctl -D $PG/data -m fast stop" >/dev/null 2>&1 || true' EXIT
+export PGHOST=127.0.0.1 PGPORT=5544 PGUSER=postgres PGDATABASE=maqs PGOPTIONS="-c client_min_messages=warning"
+createdb maqs
+psql -q -v ON_ERROR_STOP=1 -f stubs/sqlserver/schema.sql
+dotnet bin/sqlserver/sqlserver.dll 14330 "Host=127.0.0.1;Port=5544;Username=postgres;Database=maqs" >/tmp/maqs-sqlserver.log 2>&1 & pids="$pids $!"
 sleep 1
 cd bin
 if [ "$1" = test ]; then
   mono --debug tests.exe $2
 else
+  psql -q -f ../stubs/sqlserver/sample.sql
   [ -f /application/maqs.net/PDS.INI ] || cp ../src/PDS.INI /application/maqs.net/PDS.INI
   cp -n ../stubs/data/* /diskonchip/maqs.net/
   mono maqs5.exe

@@ -134,7 +134,7 @@ Public Module SQLServerStuff
     Public Sub sqlCheckOpIDPermission()
         Try
             If Not SetSQL("select AddAllow, Staffname, staffid from ufn_getstaffallow(@op," & Op_Inst.permission.ToString & ", @site)") Then
-                Op_Inst.OpName = "NOT FOUND'"
+                Op_Inst.OpName = "NOT FOUND"
                 Exit Sub
             End If
             AddSQLParam("@op", Op_Inst.OpCode)
