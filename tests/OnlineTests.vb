@@ -74,4 +74,70 @@ insert into itemowner values ('MAIN', '000000000001');"
         Dim lines = Scanned()
         Assert.Equal({"O/1/100/10/1/1/4", "O/1/101/10/2/2/2"}, lines.Select(Function(l) String.Join("/", l("type"), l("staffid"), l("maqsid"), l("storeid"), l("SupplierListId"), l("StoreCatalogueId"), l("qty"))))
     End Sub
+
+    <Fact>
+    Public Sub PurchaseOrderReceiptWritesALinePerItem()
+        Start()
+        Press("btnReceiptPO", Enter("frmInputOperator", "1001"), Enter("frmInputBox", "PO9999"), Acknowledge())
+        Press("btnReceiptPO", Enter("frmInputOperator", "1001"), Enter("frmInputBox", "PO1001"),
+              Enter("frmInputItem", "SUT300"), Enter("frmInputQty", "25"), Acknowledge(), Enter("frmInputQty", "20"),
+              Enter("frmInputItem", "IMP400"), Enter("frmInputLot", "LOT5"), Enter("frmInputQty", "2"),
+              Enter("frmInputItem", "GLV500"), Acknowledge(),
+              Enter("frmInputItem", "GLV600"), Acknowledge(),
+              Tap("frmInputItem", "cmdCancel"))
+        Assert.Equal({"The Purchase Order No. does not exist", "The quantity must not be more than 20",
+                      "The item has been fully receipted", "The item is not in the Purchase Order"}, Messages)
+        Dim lines = Scanned()
+        Assert.Equal({"R/1/PO1001/SUT300/100//20", "R/1/PO1001/IMP400/101/LOT5/2"}, lines.Select(Function(l) String.Join("/", l("type"), l("staffid"), l("PONumber"), l("productid"), l("maqsid"), l("lotno"), l("qty"))))
+    End Sub
+
+    <Fact>
+    Public Sub OperatorIsCheckedOnline()
+        Start()
+        ' 3003 holds 103 only in the database, 2002 lacks it, 9999 is unknown.
+        Press("lbIssueItems", Enter("frmInputOperator", "2002"), Answer("OK"), Enter("frmInputOperator", "9999"), Answer("OK"),
+              Enter("frmInputOperator", "3003"), Tap("frmInputStoreLoc", "cmdCancel"))
+        Assert.Equal(2, Messages.Count)
+        Assert.All(Messages, Sub(m) Assert.StartsWith("FUNCTION NOT ALLOWED", m))
+        ' With the database down, only the operator file can pass an operator.
+        Ini("DBConnStr=Data Source=127.0.0.1,14399;Initial Catalog=maqs;User ID=maqs;Password=maqs")
+        maqs5.PDSIni.GetIniValues()
+        maqs5.SQLServerStuff.CloseSQLConn()
+        Press("lbIssueItems", Enter("frmInputOperator", "3003"), Answer("OK"), Answer("No"), Answer("OK"), Tap("frmInputOperator", "cmdCancel"))
+        Assert.Equal("FUNCTION NOT ALLOWED" & vbCrLf & "CONTACT ADMIN", Messages.Last())
+    End Sub
+
+    <Fact>
+    Public Sub ProductsAreFoundByCodePartNumberAndGtin()
+        Start()
+        Press("lbReceiveItems", Enter("frmInputOperator", "1001"), Enter("frmInputStoreLoc", "MAIN"),
+              Enter("frmInputItem", "LAP100000000000001"),
+              Enter("frmInputItem", "CON100"), Answer("OK"),
+              Enter("frmInputItem", "IMP400"), Enter("frmInputLot", "LOT9"), Enter("frmInputQty", "1"),
+              Enter("frmInputItem", "SUT300"), Enter("frmInputQty", "2"),
+              Enter("frmInputItem", "S-300"), Enter("frmInputQty", "3"),
+              Enter("frmInputItem", "G500"), Act("frmSelectPartNo", Sub(f)
+                                                                    Control(Of ComboBox)(f, "cbPartDescs").SelectedIndex = 1
+                                                                    Click(f, "cmdOK")
+                                                                End Sub), Enter("frmInputQty", "4"),
+              Scan("frmInputItem", "0105012345678900"), Enter("frmInputQty", "5"),
+              Tap("frmInputItem", "cmdCancel"))
+        Assert.Equal({"Cannot receive Consumable Packs"}, Messages)
+        Assert.Equal({"LAP100/P/1", "IMP400/T/1", "SUT300/S/2", "SUT300/S/3", "GLV600/S/4", "SUT300/S/5"},
+                     Scanned().Select(Function(l) String.Join("/", l("productid"), l("ptype"), l("qty"))))
+    End Sub
+
+    <Fact>
+    Public Sub IssueItemsRefusesPacksNotReleasedAndMissingStock()
+        Start()
+        Press("lbIssueItems", Enter("frmInputOperator", "1001"), Enter("frmInputStoreLoc", "MAIN"), Enter("frmInputStoreLoc", "THEATRE1"),
+              Enter("frmInputItem", "MIN200000000000002"), Acknowledge(),
+              Enter("frmInputItem", "SCOPE1000000000003"), Acknowledge(),
+              Enter("frmInputItem", "GLV500"), Enter("frmInputQty", "1"), Acknowledge(),
+              Enter("frmInputItem", "LAP100000000000001"),
+              Tap("frmInputItem", "cmdCancel"))
+        Assert.Equal({"You are trying to issue an UNCHECKED item!", "You are trying to issue an UNSTERILE item!",
+                      "Item GLV500 is not owned by the Store Location or there is not enough stock"}, Messages)
+        Assert.Equal("LAP100", Scanned().Single()("productid"))
+    End Sub
 End Class
