@@ -921,7 +921,7 @@ lblProcessResults:
                         currentRec.Save()
                     Case "-1"
                         Msg.ShowMsg("Item/Lot was NOT assigned to this patient!", MsgType.mtError)
-                    Case "-2"
+                    Case "-3"
                         MessageBox.Show("could not connect to the wireless network")
                     Case Else
                         Msg.ShowMsg("Incorrect quantity", MsgType.mtError)

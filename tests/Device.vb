@@ -55,7 +55,7 @@ Public MustInherit Class DeviceTest
               End Sub, answers)
     End Sub
 
-    Protected Function Control(Of T As Control)(ByVal f As Control, ByVal name As String) As T
+    Protected Shared Function Control(Of T As Control)(ByVal f As Control, ByVal name As String) As T
         Return CType(f.Controls.Find(name, True).First(), T)
     End Function
 
@@ -111,6 +111,19 @@ Public MustInherit Class DeviceTest
         GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
     End Sub
 
+    Protected Shared ReadOnly FtpRoot As String = If(Environment.GetEnvironmentVariable("FTP_ROOT"), "/tmp/maqs-ftp")
+
+    ''' <summary>Waits for the transfer screen to finish, then reads its status and presses OK.</summary>
+    Protected Shared Function Transfer(ByVal status As List(Of String)) As KeyValuePair(Of String, Action(Of Form))
+        Return Act("frmTransfer", Sub(f)
+                                      While Not Control(Of Control)(f, "cmdOK").Visible
+                                          Application.DoEvents()
+                                      End While
+                                      status.Add(Control(Of Label)(f, "lblStatus").Text)
+                                      Click(f, "cmdOK")
+                                  End Sub)
+    End Function
+
     ' The steps: each names the form it waits for.
 
     ''' <summary>Types text into the form's input field and presses Enter.</summary>
@@ -151,8 +164,12 @@ Public MustInherit Class DeviceTest
 
     ''' <summary>The lines of scanned.dat, each as its fields with the padding trimmed.</summary>
     Protected Function Scanned() As Dictionary(Of String, String)()
-        If Not File.Exists(DataDir & "scanned.dat") Then Return {}
-        Return File.ReadAllLines(DataDir & "scanned.dat").Where(Function(l) l <> "").Select(
+        Return Lines(DataDir & "scanned.dat")
+    End Function
+
+    Protected Shared Function Lines(ByVal file As String) As Dictionary(Of String, String)()
+        If Not IO.File.Exists(file) Then Return {}
+        Return IO.File.ReadAllLines(file).Where(Function(l) l <> "").Select(
             Function(l) l.Split({"||"}, StringSplitOptions.RemoveEmptyEntries).ToDictionary(
                 Function(f) f.Substring(0, f.IndexOf("="c)), Function(f) f.Substring(f.IndexOf("="c) + 1).Trim())).ToArray()
     End Function
