@@ -1,5 +1,5 @@
 #!/bin/bash
-# "bash run.sh" starts the program as on the device; "bash run.sh test [name]" builds and runs
+# "bash run.sh [online|offline]" starts the program as on the device; "bash run.sh test [name]" builds and runs
 # the tests. Both install what is missing, build, lay out the device folders and start the
 # servers the program talks to, all on this machine.
 set -e
@@ -47,6 +47,9 @@ if [ "$1" = test ]; then
 else
   psql -q -f ../stubs/sqlserver/sample.sql
   [ -f /application/maqs.net/PDS.INI ] || cp ../src/PDS.INI /application/maqs.net/PDS.INI
+  # "bash run.sh online" points DBConnStr at the database stand-in; "offline" blanks it.
+  [ "$1" = online ] && sed -i 's|^DBConnStr=.*|DBConnStr=Data Source=127.0.0.1,14330;Initial Catalog=maqs;User ID=maqs;Password=maqs|I' /application/maqs.net/PDS.INI
+  [ "$1" = offline ] && sed -i 's|^DBConnStr=.*|DBConnStr=|I' /application/maqs.net/PDS.INI
   cp -n ../stubs/data/* /diskonchip/maqs.net/
   mono maqs5.exe
 fi
