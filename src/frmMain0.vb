@@ -911,9 +911,8 @@ lblProcessResults:
                 oInfo.Set("qty", currentRec.Quantity)
 
                 sqlPatientItemFound(oInfo)
-                ' Result codes are read differently from the S branch here. "-2" is a connection
-                ' failure, and every other code except "0" and "-1" is reported as a wrong
-                ' quantity.
+                ' "-3" is a connection failure, and every other code except "0" and "-1" is
+                ' reported as a wrong quantity.
                 Select Case oInfo.Item("result")
                     Case "0"
                         currentRec.ReturnTo = ""
