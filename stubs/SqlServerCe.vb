@@ -20,11 +20,6 @@ Namespace System.Data.SqlServerCe
             If System.IO.Path.DirectorySeparatorChar = "/"c Then path = path.Replace("\"c, "/"c)
             Return "Data Source=" & path & ";Version=3"
         End Function
-
-        Public Function Wrap(ByVal ex As System.Exception) As System.Exception
-            If TypeOf ex Is SqliteException Then Return New SqlCeException(ex.Message, ex)
-            Return ex
-        End Function
     End Module
 
     Public Class SqlCeEngine
@@ -99,24 +94,24 @@ Namespace System.Data.SqlServerCe
         Public Function ExecuteNonQuery() As Integer
             Try
                 Return Prepare().ExecuteNonQuery()
-            Catch ex As System.Exception
-                Throw Wrap(ex)
+            Catch ex As SqliteException
+                Throw New SqlCeException(ex.Message, ex)
             End Try
         End Function
 
         Public Function ExecuteScalar() As Object
             Try
                 Return Prepare().ExecuteScalar()
-            Catch ex As System.Exception
-                Throw Wrap(ex)
+            Catch ex As SqliteException
+                Throw New SqlCeException(ex.Message, ex)
             End Try
         End Function
 
         Public Function ExecuteReader() As SqlCeDataReader
             Try
                 Return New SqlCeDataReader(Prepare().ExecuteReader())
-            Catch ex As System.Exception
-                Throw Wrap(ex)
+            Catch ex As SqliteException
+                Throw New SqlCeException(ex.Message, ex)
             End Try
         End Function
     End Class
