@@ -6,7 +6,7 @@ set -e
 cd "$(dirname "$0")"
 ROOT=$PWD
 need=""
-for p in mono-complete xvfb python3-pyftpdlib fonts-liberation locales postgresql; do
+for p in mono-complete xvfb python3-pyftpdlib fonts-liberation locales postgresql matchbox-window-manager; do
   dpkg -s $p >/dev/null 2>&1 || need="$need $p"
 done
 if [ -n "$need" ]; then
@@ -23,8 +23,11 @@ cp stubs/ctlpnl.exe /windows/ctlpnl.exe
 pids=""
 trap 'kill $pids 2>/dev/null || true' EXIT
 if [ -z "$DISPLAY" ]; then
-  Xvfb :77 -screen 0 800x600x24 -nolisten tcp >/dev/null 2>&1 & pids="$pids $!"
+  Xvfb :77 -screen 0 800x600x24 -nolisten tcp -noreset >/dev/null 2>&1 & pids="$pids $!"
   export DISPLAY=:77
+  for i in $(seq 100); do [ -S /tmp/.X11-unix/X77 ] && break; sleep 0.1; done
+  # A window manager, so that each form is maximized to fill the screen as on the device.
+  matchbox-window-manager >/dev/null 2>&1 & pids="$pids $!"
 fi
 # The FTP server, holding the back office's lookup files, with PDS.INI's user and password.
 export FTP_ROOT=${FTP_ROOT:-/tmp/maqs-ftp}

@@ -59,6 +59,7 @@ Partial Class frmInputEquipCycle
         '
         'mInfo
         '
+        Me.mInfo.Enabled = False
         Me.mInfo.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular)
         Me.mInfo.Location = New System.Drawing.Point(4, 48)
         Me.mInfo.Name = "mInfo"

@@ -99,6 +99,7 @@ Partial Class frmInputTheatre
         '
         'cbTheatre
         '
+        Me.cbTheatre.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbTheatre.Location = New System.Drawing.Point(64, 210)
         Me.cbTheatre.Name = "cbTheatre"
         Me.cbTheatre.Size = New System.Drawing.Size(211, 23)

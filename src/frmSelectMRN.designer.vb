@@ -39,6 +39,7 @@
         '
         'cbMRN
         '
+        Me.cbMRN.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbMRN.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular)
         Me.cbMRN.Location = New System.Drawing.Point(39, 53)
         Me.cbMRN.Name = "cbMRN"

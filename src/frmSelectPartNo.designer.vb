@@ -38,6 +38,7 @@
         '
         'cbPartDescs
         '
+        Me.cbPartDescs.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbPartDescs.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular)
         Me.cbPartDescs.Location = New System.Drawing.Point(37, 53)
         Me.cbPartDescs.Name = "cbPartDescs"

@@ -40,6 +40,7 @@ Partial Class frmSelectPat
         '
         'cbMRN
         '
+        Me.cbMRN.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cbMRN.Font = New System.Drawing.Font("Tahoma", 8.0!, System.Drawing.FontStyle.Regular)
         Me.cbMRN.Location = New System.Drawing.Point(3, 53)
         Me.cbMRN.Name = "cbMRN"

@@ -149,6 +149,7 @@ Partial Class frmSetup
         '
         'cmbSite
         '
+        Me.cmbSite.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cmbSite.Location = New System.Drawing.Point(86, 97)
         Me.cmbSite.Name = "cmbSite"
         Me.cmbSite.Size = New System.Drawing.Size(100, 23)

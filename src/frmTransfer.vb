@@ -21,6 +21,7 @@ Public Class frmTransfer
     Private mode As TransferMode
     Private iWhichFile As Integer
     Private bGotFile As Boolean
+    Private bStarted As Boolean
     Private WithEvents ftp As FTPClient
     Private ftpThread As Thread2
 
@@ -251,6 +252,10 @@ Public Class frmTransfer
     End Sub
 
     Private Sub frmTransfer_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+
+        ' Only the first paint starts the transfer; later repaints leave its status on screen.
+        If bStarted Then Exit Sub
+        bStarted = True
 
         If mode = TransferMode.Upload Then
             UploadData()

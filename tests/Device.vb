@@ -113,12 +113,14 @@ Public MustInherit Class DeviceTest
 
     Protected Shared ReadOnly FtpRoot As String = If(Environment.GetEnvironmentVariable("FTP_ROOT"), "/tmp/maqs-ftp")
 
-    ''' <summary>Waits for the transfer screen to finish, then reads its status and presses OK.</summary>
+    ''' <summary>Waits for the transfer screen to finish, repaints it, then reads its status and presses OK.</summary>
     Protected Shared Function Transfer(ByVal status As List(Of String)) As KeyValuePair(Of String, Action(Of Form))
         Return Act("frmTransfer", Sub(f)
                                       While Not Control(Of Control)(f, "cmdOK").Visible
                                           Application.DoEvents()
                                       End While
+                                      ' Painted again, as when the screen is uncovered: the status must stay.
+                                      f.Refresh()
                                       status.Add(Control(Of Label)(f, "lblStatus").Text)
                                       Click(f, "cmdOK")
                                   End Sub)
@@ -132,9 +134,14 @@ Public MustInherit Class DeviceTest
             Sub(f)
                 Dim box = f.Controls.Find("txtInput", True).First()
                 box.Text = text
-                GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {New KeyEventArgs(Keys.Enter)})
+                PressKey(box, Keys.Enter)
             End Sub)
     End Function
+
+    ''' <summary>Presses a key in the control.</summary>
+    Public Shared Sub PressKey(ByVal c As Control, ByVal key As Keys)
+        GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {New KeyEventArgs(key)})
+    End Sub
 
     ''' <summary>Clicks a link or button of the form by name.</summary>
     Public Shared Function Tap(ByVal form As String, ByVal control As String) As KeyValuePair(Of String, Action(Of Form))

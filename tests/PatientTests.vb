@@ -160,7 +160,7 @@ insert into preferencecarddetail values (1, 100, 'SUT300', 2, 1), (1, 102, 'GLV5
         File.Delete(Directory.GetFiles(FtpRoot, "SCANPDA01*.dat").Single())
         lines = Allocate("lbPatientAlloc", {Tap("frmInputDate", "cmdOK"), Patient("M200"),
                                             Act("frmSelectPat", Sub(f)
-                                                                    Control(Of ComboBox)(f, "cbMRN").SelectedIndex = 1
+                                                                    PressKey(Control(Of ComboBox)(f, "cbMRN"), Keys.Down)
                                                                     Click(f, "cmdOK")
                                                                 End Sub), Acknowledge()},
                          {Enter("frmInputItem", "LAP100000000000001")})

@@ -11,7 +11,7 @@ Public Class TransferTests
         Dim status As New List(Of String)
         Start()
         Press("lbXfer", Transfer(status))
-        ' The screen repaints by uploading again, so its status may already read "No data to send!".
+        Assert.Equal("Transfer successful.", status.Single())
         Dim sent = Directory.GetFiles(FtpRoot, "SCANPDA01*")
         Assert.Matches("/SCANPDA01\d{14}\.dat$", sent.Single())
         Assert.Equal("type=D||productid=SUT300||" & vbCrLf, File.ReadAllText(sent.Single()))
