@@ -233,7 +233,7 @@ Partial Class frmMain0
         Me.lbDateTime.Size = New System.Drawing.Size(100, 14)
         Me.lbDateTime.TabIndex = 18
         Me.lbDateTime.Text = "24/10/2015"
-        Me.lbDateTime.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.lbDateTime.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'lbProcessItems
         '

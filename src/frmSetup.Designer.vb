@@ -314,7 +314,7 @@ Partial Class frmSetup
         Me.btnSample.Size = New System.Drawing.Size(84, 20)
         Me.btnSample.TabIndex = 38
         Me.btnSample.Text = "Show sample"
-        Me.btnSample.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.btnSample.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'btnSip
         '
@@ -338,7 +338,7 @@ Partial Class frmSetup
         Me.btnTest.Size = New System.Drawing.Size(111, 20)
         Me.btnTest.TabIndex = 29
         Me.btnTest.Text = "Test connection"
-        Me.btnTest.TextAlign = System.Drawing.ContentAlignment.TopRight
+        Me.btnTest.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'DBConnStr
         '
