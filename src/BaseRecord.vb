@@ -6,7 +6,7 @@ Imports System.IO
 ''' </summary>
 Public Class BaseRecord
 
-    Private Shared mRecordType As String
+    Private mRecordType As String
     Private mDateAndTime As String
 
     Private mBatchNo As String
@@ -468,7 +468,7 @@ Public Class BaseRecord
     ''' </summary>
     Public Sub Save()
 
-        Dim outStream As StreamWriter
+        Dim outStream As StreamWriter = Nothing
 
         Try
             ' True opens the file in append mode, so earlier records in scanned.dat are kept, and
@@ -542,10 +542,11 @@ Public Class BaseRecord
                 Case "R" 'Manual PO Delivery
                     outStream.WriteLine("type=" & mRecordType & "||staffid=" & mStaffid & "||PONumber=" & mPONumber & "||productid=" & mProductID & "||site=" & PDSIni.slSetup.Item("SITE") & "||maqsid=" & mMaQSId & "||lotno=" & mLotNo & "||qty=" & mQty & "||")
             End Select
-            outStream.Close()
         Catch newError As IOException
             ' Only IOException is caught here. Any other exception reaches the caller.
             MsgBox("Could not write record!", MsgBoxStyle.Critical, "Error writing record")
+        Finally
+            If outStream IsNot Nothing Then outStream.Close()
         End Try
 
     End Sub

@@ -64,10 +64,11 @@ Public Module SQLServerStuff
     End Function
 
     ''' <summary>
-    ''' Only the reference is dropped; the next DBIsConnected call builds and opens a new
+    ''' Closes the connection and drops it; the next DBIsConnected call builds and opens a new
     ''' connection.
     ''' </summary>
     Public Sub CloseSQLConn()
+        If Not ssConn Is Nothing Then ssConn.Close()
         ssConn = Nothing
     End Sub
 
@@ -630,7 +631,7 @@ Public Module SQLServerStuff
                 pParams.Set("expired", "0")
                 ' Expiry is checked only for type T. today is parsed with the device culture, so
                 ' the comparison needs a culture that reads day first.
-                If ptype = "T" And Convert.ToDateTime(ssRdr("exdate")) < Convert.ToDateTime(ssRdr("today")) Then pParams.Set("expired", "1")    ' check expiry date
+                If ptype = "T" AndAlso Convert.ToDateTime(ssRdr("exdate")) < Convert.ToDateTime(ssRdr("today")) Then pParams.Set("expired", "1")    ' check expiry date
 
                 If reqqty <= Convert.ToInt32(ssRdr("qty")) Then
                     pParams.Set("result", "1")
@@ -840,6 +841,7 @@ Public Module SQLServerStuff
                     Exit Sub
                 Else
                     pParams("prodcode") = "NOT FOUND"
+                    Exit Sub
                 End If
             End If
 

@@ -240,21 +240,20 @@ Public Module SQLStuff
     Public Sub AddCartDataToTemp(ByRef sl As StringList)
 
         OpenConn()
-
-        scCmd.CommandText = "insert into temp(fStaffId,fMaqsId,fStoreId,fQty,fSupplierListId,fStoreCatalogueId) values(?, ?, ?, ?, ?, ?)"
-
-        scCmd.Parameters.Clear()
-
-        ' Each value is converted to an integer first, so text that is not a number throws before
-        ' the insert.
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStaffId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("staffid"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fMaqsId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("maqsid"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStoreId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("storeid"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fSupplierListId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("supplierlistid"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStoreCatalogueId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("storecatalogueid"))
-
         Try
+
+            scCmd.CommandText = "insert into temp(fStaffId,fMaqsId,fStoreId,fQty,fSupplierListId,fStoreCatalogueId) values(?, ?, ?, ?, ?, ?)"
+
+            scCmd.Parameters.Clear()
+
+            ' Each value is converted to an integer first, so text that is not a number throws before
+            ' the insert.
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStaffId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("staffid"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fMaqsId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("maqsid"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStoreId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("storeid"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fSupplierListId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("supplierlistid"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStoreCatalogueId", System.Data.SqlDbType.Int)).Value = Convert.ToInt32(sl("storecatalogueid"))
 
             scCmd.ExecuteNonQuery()
 
@@ -296,31 +295,30 @@ Public Module SQLStuff
         End If
 
         OpenConn()
-
-
-        ' The ? markers are positional, so the parameters below must be added in this column
-        ' order.
-        scCmd.CommandText = "insert into temp(fProdCode, fSerialNo, fDesc, " +
-                                   "fQty, fLotNo, fProdType, fPartNo, fStockType) " +
-                            " values(?, ?, ?, ?, ?, ?, ?, ?)"
-
-        scCmd.Parameters.Clear()
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdCode", System.Data.SqlDbType.NText)).Value = sl("prodcode")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fSerialNo", System.Data.SqlDbType.NText)).Value = sl("serialno")
-        'Description is too long
-        If sl("proddesc").Length > 60 Then
-            sl("proddesc") = sl("proddesc").Substring(0, 60)
-        End If
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fDesc", System.Data.SqlDbType.NText)).Value = sl("proddesc")
-        ' fQty is smallint, so the value must lie between -32768 and 32767, or Convert.ToInt16
-        ' throws before the insert runs.
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fLotNo", System.Data.SqlDbType.NText)).Value = sl("lotno")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdType", System.Data.SqlDbType.NText)).Value = sl("prodtype")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fPartNo", System.Data.SqlDbType.NText)).Value = sl("partno")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStockType", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("stocktype"))
-
         Try
+
+
+            ' The ? markers are positional, so the parameters below must be added in this column
+            ' order.
+            scCmd.CommandText = "insert into temp(fProdCode, fSerialNo, fDesc, " +
+                                       "fQty, fLotNo, fProdType, fPartNo, fStockType) " +
+                                " values(?, ?, ?, ?, ?, ?, ?, ?)"
+
+            scCmd.Parameters.Clear()
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdCode", System.Data.SqlDbType.NText)).Value = sl("prodcode")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fSerialNo", System.Data.SqlDbType.NText)).Value = sl("serialno")
+            'Description is too long
+            If sl("proddesc").Length > 60 Then
+                sl("proddesc") = sl("proddesc").Substring(0, 60)
+            End If
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fDesc", System.Data.SqlDbType.NText)).Value = sl("proddesc")
+            ' fQty is smallint, so the value must lie between -32768 and 32767, or Convert.ToInt16
+            ' throws before the insert runs.
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fLotNo", System.Data.SqlDbType.NText)).Value = sl("lotno")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdType", System.Data.SqlDbType.NText)).Value = sl("prodtype")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fPartNo", System.Data.SqlDbType.NText)).Value = sl("partno")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fStockType", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("stocktype"))
 
             scCmd.ExecuteNonQuery()
 
@@ -337,23 +335,22 @@ Public Module SQLStuff
     Public Sub AddSTakeToTemp(ByRef sl As StringList)
 
         OpenConn()
-
-        scCmd.CommandText = "insert into temp(fProdCode, fSerialNo, fDesc, " +
-                                   "fQty, fLotNo, fProdType) " +
-                       " values(?, ?, ?, ?, ?, ?)"
-        scCmd.Parameters.Clear()
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdCode", System.Data.SqlDbType.NText)).Value = sl("prodcode")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fSerialNo", System.Data.SqlDbType.NText)).Value = sl("serialno")
-        'Description is too long
-        If sl("proddesc").Length > 100 Then
-            sl("proddesc") = sl("proddesc").Substring(0, 100)
-        End If
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fDesc", System.Data.SqlDbType.NText)).Value = sl("proddesc")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fLotNo", System.Data.SqlDbType.NText)).Value = sl("lotno")
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdType", System.Data.SqlDbType.NText)).Value = sl("prodtype")
-
         Try
+
+            scCmd.CommandText = "insert into temp(fProdCode, fSerialNo, fDesc, " +
+                                       "fQty, fLotNo, fProdType) " +
+                           " values(?, ?, ?, ?, ?, ?)"
+            scCmd.Parameters.Clear()
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdCode", System.Data.SqlDbType.NText)).Value = sl("prodcode")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fSerialNo", System.Data.SqlDbType.NText)).Value = sl("serialno")
+            'Description is too long
+            If sl("proddesc").Length > 100 Then
+                sl("proddesc") = sl("proddesc").Substring(0, 100)
+            End If
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fDesc", System.Data.SqlDbType.NText)).Value = sl("proddesc")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fLotNo", System.Data.SqlDbType.NText)).Value = sl("lotno")
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdType", System.Data.SqlDbType.NText)).Value = sl("prodtype")
 
             scCmd.ExecuteNonQuery()
 
@@ -370,24 +367,23 @@ Public Module SQLStuff
     Public Sub AddStockToTemp(ByRef sl As StringList)
 
         OpenConn()
-
-        scCmd.CommandText = "insert into temp(fProdCode, fDesc, fQty, fProdType) values(?, ?, ?, ?)"
-
-        scCmd.Parameters.Clear()
-
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdCode", System.Data.SqlDbType.NText)).Value = sl("prodcode")
-
-        'Description is too long
-        If sl("proddesc").Length > 60 Then
-            sl("proddesc") = sl("proddesc").Substring(0, 60)
-        End If
-
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fDesc", System.Data.SqlDbType.NText)).Value = sl("proddesc")
-
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
-        scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdType", System.Data.SqlDbType.NText)).Value = sl("prodtype")
-
         Try
+
+            scCmd.CommandText = "insert into temp(fProdCode, fDesc, fQty, fProdType) values(?, ?, ?, ?)"
+
+            scCmd.Parameters.Clear()
+
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdCode", System.Data.SqlDbType.NText)).Value = sl("prodcode")
+
+            'Description is too long
+            If sl("proddesc").Length > 60 Then
+                sl("proddesc") = sl("proddesc").Substring(0, 60)
+            End If
+
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fDesc", System.Data.SqlDbType.NText)).Value = sl("proddesc")
+
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fQty", System.Data.SqlDbType.SmallInt)).Value = Convert.ToInt16(sl("qty"))
+            scCmd.Parameters.Add(New SqlServerCe.SqlCeParameter("fProdType", System.Data.SqlDbType.NText)).Value = sl("prodtype")
 
             scCmd.ExecuteNonQuery()
 

@@ -114,9 +114,9 @@ Public Class frmInputPatient
 
     ' data received from currently connected PDA
     Private Sub DataRcvd(ByVal value As String)
-        ' Scanned data fills whichever box has focus. The patient box moves on to the episode box,
-        ' and the episode box submits.
-        If txtInput.Focused Then
+        ' Scanned data fills whichever box has focus, and the patient box while the episode box is
+        ' hidden. The patient box moves on to the episode box, and the episode box submits.
+        If txtInput.Focused Or Not txtEpisode.Visible Then
             txtInput.Text = value
             If txtEpisode.Visible Then
                 txtEpisode.Focus()
@@ -161,8 +161,9 @@ Public Class frmInputPatient
     Private Sub cmdOK_LinkClicked(ByVal sender As Object, ByVal e As OpenNETCF.Windows.Forms.LinkLabel2LinkClickedEventArgs) Handles cmdOK.LinkClicked
         Dim sPat As String
 
-        ' Disabled so a scan and an Enter key cannot run this twice. It is re-enabled only when
-        ' txtInput gets focus, which is why every path that does not close calls txtInput.Focus().
+        ' Disabled so a scan and an Enter key cannot run this twice. It is re-enabled when txtInput
+        ' gets focus, which is why every path that does not close calls txtInput.Focus(), and at
+        ' once for an empty entry, which leaves the focus where it is.
         cmdOK.Enabled = False
 
         txtInput.Text = RTrim(LTrim(txtInput.Text))
@@ -240,8 +241,8 @@ Public Class frmInputPatient
 
             ' if found one patient then check confirm entry with user
             ' if user selects "yes" then set properties and return DialogResult.OK
-            ' else do nothing
-            If i_len <> 2 Then
+            ' else do nothing; a site choice (8) is made below instead
+            If i_len <> 2 And i_len <> 8 Then
                 Dim i_patients() As String
                 Dim sp As String
                 Dim slr As New StringList
@@ -378,6 +379,8 @@ Public Class frmInputPatient
 
             End If
 
+        Else
+            cmdOK.Enabled = True
         End If
     End Sub
 

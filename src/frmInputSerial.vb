@@ -56,7 +56,7 @@ Partial Public Class frmInputSerial
 	End Sub
 #End Region
 
-    Private Sub txtInput_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtInput_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtInput.KeyDown
         If e.KeyCode = System.Windows.Forms.Keys.Enter Then
             cmdOK_LinkClicked(sender, Nothing)
         End If

@@ -60,6 +60,7 @@ Public Class frmMain0
         ' This check runs before the scanner and the ini file are opened.
         If PrevInstance.IsInstanceRunning = True Then
             ExitApp()
+            Exit Sub
         End If
 
         oPDA = New pda
@@ -68,6 +69,7 @@ Public Class frmMain0
         If Not find_data_dir("maqs.net") Then
             MsgBox("Could not find MaQs.NET data directory! Please re-install MaQs.NET. Application will now terminate.", MsgBoxStyle.Critical, Nothing)
             ExitApp()
+            Exit Sub
         End If
 
         PDSIni = New PDSIniRecord()
@@ -155,8 +157,9 @@ Public Class frmMain0
     ''' </summary>
     Private Sub ExitApp()
         Try
-            oPDA.Term_Scanner()
-            PDSIni.dispose()
+            ' Load can end before the scanner or the ini file is opened.
+            If oPDA IsNot Nothing Then oPDA.Term_Scanner()
+            If PDSIni IsNot Nothing Then PDSIni.dispose()
             StopFullScreen(Me)
             Application.Exit()
 
@@ -1319,6 +1322,7 @@ lblProcessResults:
         Dim ret As Boolean
         Dim o As New frmInputBox("Enter Purchase Order No.", "Purchase Order No.")
         o.ShowDialog()
+        o.Dispose()
         If o.Result = "" Then
             Exit Sub
         End If
@@ -1362,9 +1366,10 @@ lblProcessResults:
                 GoTo lblNext
             End If
 
-            ' PartNo is cleared for each item. LotNo is replaced only when the PO line needs a
-            ' lot.
+            ' PartNo and LotNo are cleared for each item. LotNo is set only when the PO line
+            ' needs a lot.
             currentRec.PartNo = ""
+            currentRec.LotNo = ""
 
             If sqlLotNoReqd(iTempID, iTempLotReq) Then
                 If Not LotNo.GetLotNoFF(currentRec.LotNo, currentRec.PartNo) Then
@@ -1495,6 +1500,7 @@ lblNext:
         If MsgBox("Exit the program - are you sure?", MsgBoxStyle.YesNo, "Confirm") = vbYes Then
             Dim o As New frmInputBox("Enter system password.", "System password required")
             o.ShowDialog()
+            o.Dispose()
             If o.Result <> "" Then
                 If o.Result = PDSIni.slSetup("SYSTEM PASSWORD") Then
                     ' The power state call is made before ExitApp releases the scanner.
@@ -1559,6 +1565,7 @@ lblNext:
         ' without a message.
         Dim o As New frmInputBox("Enter system password.", "System password required")
         o.ShowDialog()
+        o.Dispose()
         If o.Result = "" Then
             Exit Sub
         End If
@@ -1684,6 +1691,7 @@ lblNext:
 
         Dim o As New frmInputBox("Enter system password.", "System password required")
         o.ShowDialog()
+        o.Dispose()
         If o.Result <> "" Then
             If o.Result = PDSIni.slSetup("SYSTEM PASSWORD") Then
                 frmSetupInstance = New frmSetup()
@@ -1850,6 +1858,7 @@ lblNext:
         Dim o As New frmTransfer
         o.Init(TransferMode.Upload, 0)
         o.ShowDialog()
+        o.Dispose()
         CheckIP()
 
     End Sub

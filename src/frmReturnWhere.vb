@@ -35,6 +35,7 @@ Public Class frmReturnWhere
             Me.cbReason.Items.Add(sTmp)
             sTmp = tf.ReadLine()
         End While
+        tf.Close()
         Me.cbReason.SelectedIndex = 0
 
         rbCSSD.ForeColor = Color.Red

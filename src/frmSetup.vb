@@ -90,15 +90,15 @@ Public Class frmSetup
 
         Try
             i = 0
-            Dim sr As New System.IO.StreamReader(dataDir & "sites.txt")
-            cmbSite.Items.Clear()
-            Do
-                desc = sr.ReadLine
-                If Not (desc Is Nothing) AndAlso desc <> "" Then
-                    cmbSite.Items.Add(desc.Substring(0, 20).Trim)
-                End If
-            Loop Until desc Is Nothing
-            sr.Close()
+            Using sr As New System.IO.StreamReader(dataDir & "sites.txt")
+                cmbSite.Items.Clear()
+                Do
+                    desc = sr.ReadLine
+                    If Not (desc Is Nothing) AndAlso desc <> "" Then
+                        cmbSite.Items.Add(desc.PadRight(20).Substring(0, 20).Trim)
+                    End If
+                Loop Until desc Is Nothing
+            End Using
         Catch exs As Exception
             ShowError("Could not retrieve SITE descriptions.", exs, MsgBoxStyle.Exclamation)
         End Try
@@ -120,15 +120,15 @@ Public Class frmSetup
 
         Try
             j = 0
-            Dim sr As New System.IO.StreamReader(dataDir & "hosts.txt")
-            cmbHosts.Items.Clear()
-            Do
-                desc = sr.ReadLine
-                If Not (desc Is Nothing) AndAlso desc <> "" Then
-                    cmbHosts.Items.Add(Trim(desc.Substring(0, 50)))
-                End If
-            Loop Until desc Is Nothing
-            sr.Close()
+            Using sr As New System.IO.StreamReader(dataDir & "hosts.txt")
+                cmbHosts.Items.Clear()
+                Do
+                    desc = sr.ReadLine
+                    If Not (desc Is Nothing) AndAlso desc <> "" Then
+                        cmbHosts.Items.Add(Trim(desc.PadRight(50).Substring(0, 50)))
+                    End If
+                Loop Until desc Is Nothing
+            End Using
         Catch exs As Exception
 
         End Try

@@ -25,6 +25,8 @@ Public Class frmStockTake
 
 
     Private Sub btnScan_LinkClicked(ByVal sender As Object, ByVal e As OpenNETCF.Windows.Forms.LinkLabel2LinkClickedEventArgs) Handles btnScan.LinkClicked
+        ' An empty account file leaves no store to pick.
+        If cbStores.SelectedIndex < 0 Then Exit Sub
         currentRec = New BaseRecord("M")
         currentRec.SetDateAndTime()
         currentRec.OperatorID = Op_Inst.OpCode
@@ -96,14 +98,12 @@ Public Class frmStockTake
                     Case "T"
                         If Not GetLotNoFF(currentRec.LotNo, currentRec.PartNo) Then
                             currentRec = Nothing
-                            Me.DialogResult = Windows.Forms.DialogResult.OK
                             Exit Sub
                         End If
                         item("lotno") = currentRec.LotNo
                         'Now get the q for this LOT
                         If Not GetQuantityFF(currentRec.Quantity, "", "") Then
                             currentRec = Nothing
-                            Me.DialogResult = Windows.Forms.DialogResult.OK
                             Exit Sub
                         End If
                         item("qty") = currentRec.Quantity
@@ -146,6 +146,7 @@ Public Class frmStockTake
 
 
     Private Sub btnReset_LinkClicked(ByVal sender As System.Object, ByVal e As OpenNETCF.Windows.Forms.LinkLabel2LinkClickedEventArgs) Handles btnReset.LinkClicked
+        If cbStores.SelectedIndex < 0 Then Exit Sub
         If MsgBox("Delete all stock records for " + cbStores.SelectedItem + " Are you sure?", MsgBoxStyle.YesNo, "") = MsgBoxResult.Yes Then
             ' An "L" record carrying only operator and store asks for the reset; unlike "M"
             ' records, no date or time is set.

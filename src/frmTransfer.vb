@@ -87,8 +87,10 @@ Public Class frmTransfer
 
         Catch ex As Exception
 
-            ' If the setting is bad, port keeps the value 0 and the connect below still runs.
+            ' A bad setting is reported and nothing is sent.
             lblStatus.Text = "Invalid FTP port. Check INI file."
+            cmdOK.Visible = True
+            Exit Sub
 
         End Try
 
@@ -116,7 +118,7 @@ Public Class frmTransfer
             Me.currentFileSize = fi.Length
 
             ' Transfer the file as .dtx first and then rename to .dat
-            remoteFile = "SCAN" & PDSIni.slSetup.Item("UNIT ID") & DateTime.Now.ToString("ddMMyyyyhhmmss")
+            remoteFile = "SCAN" & PDSIni.slSetup.Item("UNIT ID") & DateTime.Now.ToString("ddMMyyyyHHmmss")
 
             ' Start the transfer itself
             ftp.Put(dataDir & "scanned.dat", remoteFile & ".dtx")
@@ -141,6 +143,11 @@ Public Class frmTransfer
             If debugMode = True Then outMsg = outMsg & ex.Message
 
             lblStatus.Text = outMsg
+
+            Try
+                ftp.Quit()
+            Catch
+            End Try
 
         End Try
 
@@ -170,6 +177,8 @@ Public Class frmTransfer
         Catch ex As Exception
 
             lblStatus.Text = "Invalid FTP port. Check INI file."
+            cmdOK_LinkClicked(Nothing, Nothing)
+            Exit Sub
 
         End Try
 
@@ -212,7 +221,8 @@ Public Class frmTransfer
 
             Catch ex As Exception
                 ' The not-available message appears only when RETR occurs after the first
-                ' character of the error. Any other failure leaves bGotFile False with no message.
+                ' character of the error. Any other failure leaves bGotFile False, and the caller
+                ' reports it.
                 If ex.Message.IndexOf("RETR") > 0 Then
 
                     If iWhichFile = 11 Then
@@ -229,7 +239,7 @@ Public Class frmTransfer
 
             End Try
 
-            lblStatus.Text = "Transfer successful."
+            If bGotFile Then lblStatus.Text = "Transfer successful."
             ftp.Quit()
 
 

@@ -295,7 +295,8 @@ Public Module General
                         GetVarValue(str, val, 12)
                         '// int zipcode
                     Case Else
-                        val = ""
+                        ' keeps the value of a 23n AI read above
+                        If AI.Substring(0, 2) <> "23" Then val = ""
                 End Select
             End If
             ' The 31n to 36n measure AIs are three digits plus a decimal-place digit, so the last
@@ -412,10 +413,11 @@ Public Module General
     ''' the function's default is False.
     ''' </summary>
     Public Function UsePreAlloc() As Boolean
+        Dim inputstream As StreamReader = Nothing
         Try
 
             Dim theSiteFile As String
-            Dim inputstream As New StreamReader(dataDir & "sites.txt")
+            inputstream = New StreamReader(dataDir & "sites.txt")
             Dim s As String
 
             Do
@@ -438,6 +440,8 @@ Public Module General
                 Return False
             End If
         Catch
+        Finally
+            If inputstream IsNot Nothing Then inputstream.Close()
         End Try
     End Function
 
@@ -619,6 +623,7 @@ Public Class StringList
     Public Sub AddAtFront(ByVal s As String, ByVal v As String)
         Dim temp As New StringList
         temp.Add(Me)
+        temp.Remove(s)
         Clear()
         Me.Set(s, v)
         Add(temp)

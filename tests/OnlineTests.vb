@@ -80,15 +80,16 @@ insert into itemowner values ('MAIN', '000000000001');"
         Start()
         Press("btnReceiptPO", Enter("frmInputOperator", "1001"), Enter("frmInputBox", "PO9999"), Acknowledge())
         Press("btnReceiptPO", Enter("frmInputOperator", "1001"), Enter("frmInputBox", "PO1001"),
-              Enter("frmInputItem", "SUT300"), Enter("frmInputQty", "25"), Acknowledge(), Enter("frmInputQty", "20"),
               Enter("frmInputItem", "IMP400"), Enter("frmInputLot", "LOT5"), Enter("frmInputQty", "2"),
+              Enter("frmInputItem", "SUT300"), Enter("frmInputQty", "25"), Acknowledge(), Enter("frmInputQty", "20"),
               Enter("frmInputItem", "GLV500"), Acknowledge(),
               Enter("frmInputItem", "GLV600"), Acknowledge(),
               Tap("frmInputItem", "cmdCancel"))
         Assert.Equal({"The Purchase Order No. does not exist", "The quantity must not be more than 20",
                       "The item has been fully receipted", "The item is not in the Purchase Order"}, Messages)
         Dim lines = Scanned()
-        Assert.Equal({"R/1/PO1001/SUT300/100//20", "R/1/PO1001/IMP400/101/LOT5/2"}, lines.Select(Function(l) String.Join("/", l("type"), l("staffid"), l("PONumber"), l("productid"), l("maqsid"), l("lotno"), l("qty"))))
+        ' The item after one with a lot has none.
+        Assert.Equal({"R/1/PO1001/IMP400/101/LOT5/2", "R/1/PO1001/SUT300/100//20"}, lines.Select(Function(l) String.Join("/", l("type"), l("staffid"), l("PONumber"), l("productid"), l("maqsid"), l("lotno"), l("qty"))))
     End Sub
 
     <Fact>

@@ -156,9 +156,13 @@ insert into preferencecarddetail values (1, 100, 'SUT300', 2, 1), (1, 102, 'GLV5
                       "The stock is expired! Use anyway?"}, Messages)
         Assert.Equal("PRE400/M999/", String.Join("/", lines.Single()("productid"), lines.Single()("patientid"), lines.Single()("episode")))
 
-        ' Two patients with one MRN: the picker chooses.
+        ' Two patients with one MRN, scanned with the episode box hidden: the picker chooses.
         File.Delete(Directory.GetFiles(FtpRoot, "SCANPDA01*.dat").Single())
-        lines = Allocate("lbPatientAlloc", {Tap("frmInputDate", "cmdOK"), Patient("M200"),
+        lines = Allocate("lbPatientAlloc", {Tap("frmInputDate", "cmdOK"),
+                                            Act("frmInputPatient", Sub(f)
+                                                                       Control(Of CheckBox)(f, "cbPrivPat").Focus()
+                                                                       Symbol.Barcode.Reader.Trigger("M200")
+                                                                   End Sub),
                                             Act("frmSelectPat", Sub(f)
                                                                     PressKey(Control(Of ComboBox)(f, "cbMRN"), Keys.Down)
                                                                     Click(f, "cmdOK")

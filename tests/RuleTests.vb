@@ -37,6 +37,17 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub RecordsKeepTheirTypeAndListsOneValueAKey()
+        Start()
+        Dim issue As New maqs5.BaseRecord("B"), receipt As New maqs5.BaseRecord("D")
+        issue.Save()
+        Assert.Equal("B", Scanned().Single()("type"))
+        Dim sl As New maqs5.StringList From {{"a", "1"}, {"b", "2"}}
+        sl.AddAtFront("b", "3")
+        Assert.Equal("b=3|a=1", sl.ToString())
+    End Sub
+
+    <Fact>
     Public Sub BarcodesGiveTheirItemAndLot()
         ' HIBCC: "+" then the labeller code (4), the item code and a unit of measure, "/" and a
         ' secondary "$$" with an expiry flag 3, a 6-digit date and the lot.

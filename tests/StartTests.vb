@@ -29,6 +29,31 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub StartEndsWithoutTheSettingsFile()
+        File.Delete(AppDir & "PDS.INI")
+        Start(Answer("OK"))
+        Assert.StartsWith("Could not find MaQs.NET data directory!", Messages.Single())
+        Assert.Null(maqs5.PDSIni)
+        Assert.False(Main.Visible)
+    End Sub
+
+    <Fact>
+    Public Sub StartEndsWhileAnotherCopyRuns()
+        Dim other = Process.Start("mono", """" & GetType(maqs5.frmMain0).Assembly.Location & """")
+        Try
+            ' The other copy holds its single-instance lock once it is loaded.
+            While Not File.ReadAllText("/proc/locks").Contains(" " & other.Id & " ")
+                Threading.Thread.Sleep(100)
+            End While
+            Start()
+            Assert.Null(maqs5.oPDA)
+            Assert.False(Main.Visible)
+        Finally
+            other.Kill()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub SetupNeedsThePasswordAndRewritesTheSettings()
         Start()
         Press("lbSetup", Enter("frmInputBox", "wrong"), Answer("OK"))
