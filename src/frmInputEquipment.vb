@@ -79,8 +79,7 @@ Public Class frmInputEquipment
     End Sub
 
     Private Sub txtInput_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtInput.KeyDown
-        ' 13 is the Enter key.
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             cmdOK_LinkClicked(sender, Nothing)
         End If
     End Sub

@@ -124,11 +124,9 @@ Public Class frmInputStoreLoc
 
     Private Sub txtInput_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtInput.KeyDown
 
-        ' Make sure that the ENTER key was pressed.  The
-        ' ENTER key's value is 13, so we can check for that
-        ' key specifically.
+        ' Make sure that the ENTER key was pressed.
         ' I am told on the iPAQ that the enter key does not produce a shift
-         If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' The enter key was pressed.
             cmdOK_LinkClicked(sender, Nothing)
         End If

@@ -1504,7 +1504,7 @@ lblNext:
             If o.Result <> "" Then
                 If o.Result = PDSIni.slSetup("SYSTEM PASSWORD") Then
                     ' The power state call is made before ExitApp releases the scanner.
-                    Call API.SetSystemPowerState(vbNullString, 8388608, 0)
+                    Call API.SetSystemPowerState(vbNullString, API.POWER_STATE_RESET, 0)
                     ExitApp()
                 Else
                     MsgBox("Password incorrect!", MsgBoxStyle.Exclamation, Nothing)

@@ -248,7 +248,7 @@ Public Module General
                     str = s.Substring(2)
                     GetVarValue(str, val, 8)
                     '// Reserved for special vertical applications
-                Case "90", "91", "92", "93", "94", "95", "96", "97", "98", TDBERROR
+                Case "90", "91", "92", "93", "94", "95", "96", "97", "98", "99"
                     str = s.Substring(2)
                     GetVarValue(str, val, 30)
                 Case Else
