@@ -227,7 +227,7 @@ Public Class frmInputItem
 
         ' A count of 0 still returns True, so ItemFound goes on to the GTIN and serial-number
         ' fallbacks. Only cancelling the picker returns False.
-        iCount = CInt(CDec(slData("count")))
+        iCount = CInt(slData("count"))
 
         Select Case iCount
             Case 0

@@ -84,7 +84,7 @@ Public Class frmInputLot
         End If
 
         ' Appends to the last scanned item's line, e.g. "ABC" becomes "ABC/L123".
-        General.oDisplayInfo.Items(CType(iLastItemScanned, Integer)) = (General.oDisplayInfo.Items(CType(iLastItemScanned, Integer)) + "/") + sLotNo
+        General.oDisplayInfo.Items(iLastItemScanned) = General.oDisplayInfo.Items(iLastItemScanned) + "/" + sLotNo
 
         Me.DialogResult = Windows.Forms.DialogResult.OK
 

@@ -44,10 +44,7 @@ Public Class frmInputPatient
 
     End Property
 
-    ''' <summary>
-    ''' The Integer field is returned as text, so an unmatched patient reads "-1".
-    ''' </summary>
-    Public ReadOnly Property PatientId_Int() As String
+    Public ReadOnly Property PatientIdInt() As Integer
         Get
             Return iPatientIdInt
         End Get

@@ -24,7 +24,7 @@ Public Class frmSelectMRN
         Dim strDesc As String
         ' Keys start at 1. A count of "2" reads dob1, name1, site1, then dob2, name2, site2. Count
         ' must be at least 1 so the first entry can be selected.
-        For intCount = 1 To Convert.ToInt32(Convert.ToDecimal(slData.Item("count")))
+        For intCount = 1 To Convert.ToInt32(slData.Item("count"))
             strTemp = "dob" & intCount.ToString
             strDesc = slData.Item(strTemp) & " - "
             strTemp = "name" & intCount.ToString

@@ -23,7 +23,7 @@ Public Class frmSelectPartNo
         Dim strTemp As String
         ' Descriptions are read in order as desc1 to descN. Count must be at least 1 so the first
         ' entry can be selected.
-        For intCount = 1 To Convert.ToInt32(Convert.ToDecimal(slData.Item("count")))
+        For intCount = 1 To Convert.ToInt32(slData.Item("count"))
             strTemp = "desc" & intCount.ToString
             cbPartDescs.Items.Add(slData.Item(strTemp))
         Next

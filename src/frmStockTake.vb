@@ -64,8 +64,8 @@ Public Class frmStockTake
                 currentRec.ProductID = item("prodcode")
                 currentRec.SerialNo = item("serialno")
                 ' Quantity defaults to 1, which is what packs keep.
-                currentRec.Quantity = CStr(1)
-                item("qty") = CStr(1)
+                currentRec.Quantity = "1"
+                item("qty") = "1"
                 currentRec.LotNo = ""
                 item("lotno") = ""
                 'item already has prodtype, prodcode & qtyunit

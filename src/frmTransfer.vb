@@ -281,7 +281,7 @@ Public Class frmTransfer
         Try
             ' 512 of 2048 bytes gives 25. If the size is zero or the ratio falls outside 0 to 100,
             ' the bar is left unchanged.
-            Me.pbProgress.Value = Convert.ToInt32((bytesTransferred.ByteCount / CType(Me.currentFileSize, Double)) * 100)
+            Me.pbProgress.Value = Convert.ToInt32((bytesTransferred.ByteCount / Me.currentFileSize) * 100)
         Catch ex As Exception
         End Try
 

@@ -17,8 +17,7 @@ Public Module patient
                     brC.Episode = frm.Episode
                     brC.PrivPatient = frm.PatType
                     brC.PatientSite = frm.Site_id
-                    ' If CInt throws, the fields above are already set on brC.
-                    brC.PatientIdInt = CInt(frm.PatientId_Int)
+                    brC.PatientIdInt = frm.PatientIdInt
                 End If
                 Return True
             End If
