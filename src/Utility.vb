@@ -92,24 +92,20 @@ Module Utility
     End Sub
 
     Public Function IsAddrIP(ByVal s As String) As Boolean
-        Dim s1 As String
         Dim iLen As Integer
         iLen = InStr(s, ".")
         If iLen = 0 Then Return False
-        s1 = s
         ' Only the part before the first dot is tested, so "10.anything" counts as an address and
         ' "host.lan" does not.
-        Dim arr As String() = s1.Split(New [Char]() {"."c})
+        Dim arr As String() = s.Split(New [Char]() {"."c})
         If IsNumeric(arr(0)) Then Return True
         Return False
     End Function
 
     Public Function fnCleanCode(ByVal pData As String) As String
-        Dim s As String
         ' Keeps only ASCII letters, digits, "-" and "/". Characters such as "$", "+" and spaces
         ' are removed.
-        s = Regex.Replace(pData, "[^A-Za-z0-9\-/]", "")
-        Return s
+        Return Regex.Replace(pData, "[^A-Za-z0-9\-/]", "")
     End Function
 
     Public Function Quoted(ByVal s As String) As String

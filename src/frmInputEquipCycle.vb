@@ -84,18 +84,11 @@ Public Class frmInputEquipCycle
         Dim sRecord As String = BinFind(dataDir + "EqpTask.txt", ID, 12, 114)
 
         If sRecord = "NOT FOUND" Then
-            GetEquipmentCycle = sRecord
-            Return GetEquipmentCycle
+            Return sRecord
         End If
 
-        Dim sEQPNumber As String = Trim(Mid(sRecord, 1, 10))
-        Dim sCycleID As String = Trim(Mid(sRecord, 11, 2))
         ' Cycle name is columns 63-112 of the record, trimmed.
-        Dim sCycleName As String = Trim(Mid(sRecord, 63, 50))
-
-        GetEquipmentCycle = sCycleName
-        Return GetEquipmentCycle
-
+        Return Trim(Mid(sRecord, 63, 50))
 
     End Function
 

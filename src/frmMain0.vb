@@ -54,9 +54,6 @@ Public Class frmMain0
     End Sub
 
     Private Sub frmMain0_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim oPrevInst As New PrevInstance
-
-
         ' This check runs before the scanner and the ini file are opened.
         If PrevInstance.IsInstanceRunning = True Then
             ExitApp()

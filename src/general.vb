@@ -138,17 +138,13 @@ Public Module General
         End If
     End Sub
     Public Function TheHost() As String
-        Dim s As String
-        s = PDSIni.slSetup.Item("REMOTE HOST")
-        Return s
+        Return PDSIni.slSetup.Item("REMOTE HOST")
     End Function
     ''' <summary>
     ''' A missing "WS REMOTE PORT" key gives 0, and a non-numeric value throws FormatException.
     ''' </summary>
     Public Function ThePort() As Integer
-        Dim I As Integer
-        I = Convert.ToInt32(PDSIni.slSetup.Item("WS REMOTE PORT"))
-        Return I
+        Return Convert.ToInt32(PDSIni.slSetup.Item("WS REMOTE PORT"))
     End Function
     ''' <summary>
     ''' Sets dataDir and appdir and creates the data folder if needed. The result only says whether
