@@ -420,8 +420,6 @@ Public Module General
                 theSiteFile = inputstream.ReadLine()
             Loop Until PDSIni.slSetup("SITE") = theSiteFile.Substring(0, 20).Trim
 
-            inputstream.Close()
-
             If PDSIni.slSetup("SITE") = theSiteFile.Substring(0, 20).Trim Then
                 Try
                     s = (theSiteFile.Substring(70, 1))
